@@ -493,6 +493,9 @@ Public Class RptMT0710A_Out
             ' value.
             Me.Fields("SUB_KEY").Value = Format(.Item("SUB"), "#######0")
             Me.Fields("TENPOCD").Value = Format(.Item("TENPO"), "####0")
+            ' The sub-group key is also the shelf number of the bookmark and the sub-group footer.
+            Me.Fields("TANA").Value = Me.Fields("SUB_KEY").Value
+            mintTana = .Item("SUB")
 
             '店名
             Me.Fields("TENPONM").Value = FncTenpo_Nm_Get(.Item("TENPO"))
