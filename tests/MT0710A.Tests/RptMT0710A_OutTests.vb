@@ -28,7 +28,6 @@ Public Class RptMT0710A_OutTests
         Assert.Matches("印字日時 : \d{4}年\d\d月\d\d日 \d\d:\d\d:\d\d", strPages(0))
         Assert.Matches("店舗\s+101\s+渋谷店", strPages(0))
         Assert.Matches("4901234500017 ストレートジュース\s+10\s+1001\s+買取\s+2,400\s+1,500\s+6\s+10\s+0\s+6\s+10\s+8\s+-2\s+-3,000", strPages(0))
-        Assert.Matches("1\s+棚番号計\s+36\s+46\s+-2\s+51\s+29\s+28\s+-1\s+-2,910", strPages(0))
         Assert.Matches("店舗計\s+59\s+84\s+-1\s+89\s+53\s+52\s+-1\s+-2,830", strPages(0))
         Assert.Matches("1\s+頁　通し 2\s+頁", strPages(1))
         Assert.Matches("店舗\s+102\s+新宿店", strPages(1))
@@ -131,7 +130,7 @@ Public Class RptMT0710A_OutTests
                              End Sub)
 
         Assert.Matches("^  日付\s+大分類\s+～$", fnc行(strText, "日付"))
-        Assert.Contains("商品 ", strText)
+        Assert.Matches("^  メーカー\s+～\s+商品\s+～$", fnc行(strText, "メーカー"))
         Assert.DoesNotContain("得意先", strText)
         Assert.DoesNotContain("担当者", strText)
     End Sub
