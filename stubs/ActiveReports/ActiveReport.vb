@@ -74,6 +74,7 @@ Public Class ActiveReport
         Dim lstFooter = mlstSections.OfType(Of GroupFooter)().Reverse().ToList()
         Dim intOpen As Integer = 0
         Dim dicLast = fncFields_Copy()
+        Dim lstSum = fncTextBoxes(SummaryType.SubTotal)
         Do
             Dim eArgs As New FetchEventArgs
             RaiseEvent FetchData(Me, eArgs)
@@ -83,14 +84,16 @@ Public Class ActiveReport
                 intBreak += 1
             Loop
             Dim dicNow = fncFields_Copy()
-            subFields_Set(dicLast)
-            subGroups_Close(lstFooter, intOpen, intBreak)
-            subFields_Set(dicNow)
+            If intBreak < intOpen Then
+                subFields_Set(dicLast)
+                subGroups_Close(lstFooter, intOpen, intBreak)
+                subFields_Set(dicNow)
+            End If
             For intG = intBreak To lstHeader.Count - 1
                 subGroup_Open(lstHeader(intG))
             Next
             intOpen = lstHeader.Count
-            For Each txtSum In fncTextBoxes(SummaryType.SubTotal)
+            For Each txtSum In lstSum
                 txtSum.mdecValue += Decimal.Parse(CStr(Fields(txtSum.DataField).Value), Globalization.NumberStyles.Number)
             Next
             subPrint(mlstSections.OfType(Of Detail)().FirstOrDefault())
