@@ -550,7 +550,7 @@ Public Class RptMT0710A_Out
                         End If
                         'サイズ名
                         If gintIniSizeNM = 0 Then
-                            Me.Fields("SIZENM").Value = FncSNAME_Get(8, .mudtSYOHN(0).mintSIZENO)
+                            Me.Fields("SIZENM").Value = FncSNAME_Get(9, .mudtSYOHN(0).mintSIZENO)
                         Else
                             Me.Fields("SIZENM").Value = .mudtSYOHN(0).mstrSSIZE
                         End If

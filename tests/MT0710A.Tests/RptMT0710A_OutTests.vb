@@ -75,6 +75,8 @@ Public Class RptMT0710A_OutTests
 
     <Fact>
     Public Sub ProductDetailColumns_FromTheMasters_BlankForAnUnknownProduct()
+        Assert.Matches("JU-01\s+レッド\s+Ｓ\s+1\s", fnc行(fnc印刷(Sub() gintIniSenmon = 1), "4901234500017"))
+
         Dim strText = fnc印刷(Sub()
                                  gintIniSenmon = 1
                                  gintIniSizeNM = 1
