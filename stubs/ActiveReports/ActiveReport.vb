@@ -24,6 +24,8 @@ Public Class ActiveReport
     Private ReadOnly mlstSections As New List(Of Section)
     Private mblnPageOpen As Boolean
     Private mblnPageUsed As Boolean
+    Private mlstSum As List(Of TextBox) 'SubTotal boxes, collected once per run
+    Private mlstPageCount As List(Of TextBox) 'PageCount boxes, collected once per run
 
     Public ReadOnly Property Sections(ByVal strName As String) As Section
         Get
@@ -74,7 +76,8 @@ Public Class ActiveReport
         Dim lstFooter = mlstSections.OfType(Of GroupFooter)().Reverse().ToList()
         Dim intOpen As Integer = 0
         Dim dicLast = fncFields_Copy()
-        Dim lstSum = fncTextBoxes(SummaryType.SubTotal)
+        mlstSum = fncTextBoxes(SummaryType.SubTotal)
+        mlstPageCount = fncTextBoxes(SummaryType.PageCount)
         Do
             Dim eArgs As New FetchEventArgs
             RaiseEvent FetchData(Me, eArgs)
@@ -93,7 +96,7 @@ Public Class ActiveReport
                 subGroup_Open(lstHeader(intG))
             Next
             intOpen = lstHeader.Count
-            For Each txtSum In lstSum
+            For Each txtSum In mlstSum
                 txtSum.mdecValue += Decimal.Parse(CStr(Fields(txtSum.DataField).Value), Globalization.NumberStyles.Number)
             Next
             subPrint(mlstSections.OfType(Of Detail)().FirstOrDefault())
@@ -113,7 +116,7 @@ Public Class ActiveReport
         Next
     End Sub
 
-    Private Function fncTextBoxes(ByVal typSummary As SummaryType) As IEnumerable(Of TextBox)
+    Private Function fncTextBoxes(ByVal typSummary As SummaryType) As List(Of TextBox)
         Return mlstSections.SelectMany(Function(sec) sec.Controls.OfType(Of TextBox)()).Where(Function(txt) txt.SummaryType = typSummary).ToList()
     End Function
 
@@ -130,7 +133,7 @@ Public Class ActiveReport
     ''' </summary>
     Private Sub subGroup_Open(ByVal secHeader As GroupHeader)
         secHeader.mobjKey = Fields(secHeader.DataField).Value
-        For Each txtSum In fncTextBoxes(SummaryType.SubTotal).Concat(fncTextBoxes(SummaryType.PageCount))
+        For Each txtSum In mlstSum.Concat(mlstPageCount)
             If txtSum.SummaryGroup = secHeader.Name AndAlso txtSum.SummaryRunning <> SummaryRunning.All Then txtSum.mdecValue = 0
         Next
         If secHeader.NewPage AndAlso mblnPageUsed Then subPage_Close()
@@ -140,7 +143,7 @@ Public Class ActiveReport
     Private Sub subPage_Open()
         Document.Pages.Add("")
         mblnPageOpen = True
-        For Each txtPage In fncTextBoxes(SummaryType.PageCount)
+        For Each txtPage In mlstPageCount
             txtPage.mdecValue += 1
         Next
         subOut(mlstSections.OfType(Of PageHeader)().FirstOrDefault())
