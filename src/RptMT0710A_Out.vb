@@ -23,7 +23,7 @@ Public Class RptMT0710A_Out
     ''' already hold every row at that point. Rows added later are never fetched, and the progress
     ''' total set in DataInitialize also uses this count.
     ''' </summary>
-    Private mintDitailMax As Integer = gdtbMain.Rows.Count
+    Private mintDetailMax As Integer = gdtbMain.Rows.Count
     Private mintMaxPage As Integer '作成し得る最高頁数(toolStripTextBoxでのインプットの制限に使う)
     Private mintPage As Integer '現在処理している頁数
     Private mbln1LinePrint As Boolean
@@ -378,17 +378,17 @@ Public Class RptMT0710A_Out
         ' visibility, so captions of columns hidden here or below stay hidden.
         Me.sub検索条件設定処理()
 
-        Dim intGbxnum21 As Integer = 1
+        Dim intGbxnum1 As Integer = 1
 
         ' The subtotal caption is the chosen option name of radio group 1 plus "計". A flag outside
         ' 1 to 3 keeps the layout text.
         Select Case gintRbnFlag
             Case 1
-                Me.lblSUB_TOTAL.Text = gudtラジオボックス項目Data(intGbxnum21).mstrchkNm1 & "計"
+                Me.lblSUB_TOTAL.Text = gudtラジオボックス項目Data(intGbxnum1).mstrchkNm1 & "計"
             Case 2
-                Me.lblSUB_TOTAL.Text = gudtラジオボックス項目Data(intGbxnum21).mstrchkNm2 & "計"
+                Me.lblSUB_TOTAL.Text = gudtラジオボックス項目Data(intGbxnum1).mstrchkNm2 & "計"
             Case 3
-                Me.lblSUB_TOTAL.Text = gudtラジオボックス項目Data(intGbxnum21).mstrchkNm3 & "計"
+                Me.lblSUB_TOTAL.Text = gudtラジオボックス項目Data(intGbxnum1).mstrchkNm3 & "計"
 
         End Select
 
@@ -457,7 +457,7 @@ Public Class RptMT0710A_Out
         Me.Fields("DATE").Value = Format(Now, "印字日時 : yyyy年MM月dd日 HH:mm:ss")
         ' The progress maximum is the row count captured at construction. FetchData reports the
         ' current count in slot 1.
-        gcntFP.mcntFPintPbar(0) = Me.mintDitailMax
+        gcntFP.mcntFPintPbar(0) = Me.mintDetailMax
     End Sub
 
 
@@ -465,7 +465,7 @@ Public Class RptMT0710A_Out
     '*　処理概要：DBから取得したデータを検索し、帳票にはめ込む処理
     '*　補足説明：
     '****************************************************************************
-    Private Sub RptMT0710A_Out2_FetchData(ByVal sender As Object, ByVal eArgs As DataDynamics.ActiveReports.ActiveReport.FetchEventArgs) Handles Me.FetchData
+    Private Sub RptMT0710A_Out_FetchData(ByVal sender As Object, ByVal eArgs As DataDynamics.ActiveReports.ActiveReport.FetchEventArgs) Handles Me.FetchData
 
         Dim intColumn As Integer
         Dim intGyo As Integer '処理しているデータがデータテーブル中の何行目に当たるかを求める。
@@ -475,7 +475,7 @@ Public Class RptMT0710A_Out
         intGyo = 0
 
         'データテーブルを最後まで読み切ったら終了
-        If mintI > mintDitailMax - 1 Then
+        If mintI > mintDetailMax - 1 Then
             eArgs.EOF = True
             Exit Sub
         End If
@@ -645,7 +645,7 @@ Public Class RptMT0710A_Out
         ' Builds the list of active print conditions, orders it by POSY, and prints it into ten
         ' slots. It then fills the three radio-group lines and the column captions.
         Dim dbTable500 As DataTable '*****************
-        Dim dbTable500Arr As DataTable = New DataTable
+        Dim dtbTitle保持 As DataTable = New DataTable
 
         '一端タイトル情報を収めるデータテーブルに表示したい順に格納しておく。
 
@@ -654,30 +654,30 @@ Public Class RptMT0710A_Out
         Dim rowtitle As DataRow
 
         strjyoken = " POSY "
-        Call subdtbTilet_New_Set(dbTable500Arr)
+        Call subdtbTitle_New_Set(dtbTitle保持)
         ' Starts at -1 so that after Sub検索条件格納 it holds the index of the last row added. That is
         ' the upper bound Sub検索条件設定 expects, and -1 means no row.
         intData_Max = -1
-        Call Sub検索条件格納(dbTable500Arr, intData_Max)
+        Call Sub検索条件格納(dtbTitle保持, intData_Max)
 
         ' Slots are filled by sorted position, not by item number. The row with the smallest POSY
         ' goes to lbl1, the next to lbl2, and so on.
-        Dim dvSortTitle = dbTable500Arr.DefaultView
-        Dim dtbTitle = dbTable500Arr.Clone
+        Dim dvSortTitle = dtbTitle保持.DefaultView
+        Dim dtbTitle = dtbTitle保持.Clone
         dvSortTitle.Sort = strjyoken
         For Each drv As DataRowView In dvSortTitle
             dtbTitle.ImportRow(drv.Row)
         Next
 
         '保持用データテーブルを破棄
-        dbTable500Arr.Clear()
+        dtbTitle保持.Clear()
         ' From here on the sorted copy is what Sub検索条件設定 reads.
-        dbTable500Arr = dtbTitle
+        dtbTitle保持 = dtbTitle
 
         '表示するデータをデータテーブルから検索し、印字する。
-        Call Sub検索条件設定(dbTable500Arr, intData_Max)
+        Call Sub検索条件設定(dtbTitle保持, intData_Max)
 
-        dbTable500Arr = Nothing
+        dtbTitle保持 = Nothing
 
         '======================
         '特殊共通項目 ラジオボタン2 編集
@@ -799,9 +799,9 @@ Public Class RptMT0710A_Out
     End Sub
 
     ' **********************************************
-    ' *  dtbTilet保持用データテーブル初期設定
+    ' *  dtbTitle保持用データテーブル初期設定
     ' **********************************************
-    Private Sub subdtbTilet_New_Set(ByRef dtbtitle As DataTable)
+    Private Sub subdtbTitle_New_Set(ByRef dtbtitle As DataTable)
 
         dtbtitle.Clear()
         ' Columns.Add throws on a duplicate name, so this must run once, on a fresh table. The
