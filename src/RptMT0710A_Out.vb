@@ -467,13 +467,6 @@ Public Class RptMT0710A_Out
     '****************************************************************************
     Private Sub RptMT0710A_Out_FetchData(ByVal sender As Object, ByVal eArgs As DataDynamics.ActiveReports.ActiveReport.FetchEventArgs) Handles Me.FetchData
 
-        Dim intColumn As Integer
-        Dim intGyo As Integer '処理しているデータがデータテーブル中の何行目に当たるかを求める。
-        Dim FLAG As Boolean '制御用フラグ
-
-        intColumn = gdtbMain.Columns.Count
-        intGyo = 0
-
         'データテーブルを最後まで読み切ったら終了
         If mintI > mintDetailMax - 1 Then
             eArgs.EOF = True
@@ -536,7 +529,7 @@ Public Class RptMT0710A_Out
                     .mudtSYOHN(0).mlngCD = gdtbMain.Rows(mintI).Item("SYOHN")
                     If .fnc商品_get = True Then
                         '季節
-                        Me.Fields("KISETUNM").Value = CInt(.mudtSYOHN(0).mintKISETU)
+                        Me.Fields("KISETUNM").Value = .mudtSYOHN(0).mintKISETU
                         '品番
                         Me.Fields("HINBANNM").Value = .mudtSYOHN(0).mstrHINBAN
                         '色名
@@ -644,16 +637,12 @@ Public Class RptMT0710A_Out
 
         ' Builds the list of active print conditions, orders it by POSY, and prints it into ten
         ' slots. It then fills the three radio-group lines and the column captions.
-        Dim dbTable500 As DataTable '*****************
         Dim dtbTitle保持 As DataTable = New DataTable
 
         '一端タイトル情報を収めるデータテーブルに表示したい順に格納しておく。
 
-        Dim strjyoken As String
         Dim intData_Max As Integer
-        Dim rowtitle As DataRow
 
-        strjyoken = " POSY "
         Call subdtbTitle_New_Set(dtbTitle保持)
         ' Starts at -1 so that after Sub検索条件格納 it holds the index of the last row added. That is
         ' the upper bound Sub検索条件設定 expects, and -1 means no row.
@@ -664,7 +653,7 @@ Public Class RptMT0710A_Out
         ' goes to lbl1, the next to lbl2, and so on.
         Dim dvSortTitle = dtbTitle保持.DefaultView
         Dim dtbTitle = dtbTitle保持.Clone
-        dvSortTitle.Sort = strjyoken
+        dvSortTitle.Sort = " POSY "
         For Each drv As DataRowView In dvSortTitle
             dtbTitle.ImportRow(drv.Row)
         Next
